@@ -1,0 +1,57 @@
+''' <summary>
+''' Answers the modal windows the program opens while a test runs, as a user would: a timer on the
+''' test's thread hands each new modal window to the next answer in line, and records what the
+''' window said (a message box's text, else the window's title). A window with no answer left is
+''' cancelled.
+''' </summary>
+Friend Class Dialogs
+    Implements IDisposable
+
+    Public ReadOnly Said As New List(Of String)
+    Private ReadOnly mtmrCheck As New Timer With {.Interval = 100}
+    Private ReadOnly mAnswers As New Queue(Of Action(Of Form))
+    Private ReadOnly mAnswered As New List(Of Form)
+
+    Public Sub New(ByVal ParamArray answers() As Action(Of Form))
+        For Each answer In answers
+            mAnswers.Enqueue(answer)
+        Next
+        AddHandler mtmrCheck.Tick, AddressOf Check
+        mtmrCheck.Start()
+    End Sub
+
+    Public Shared Function Click(ByVal result As DialogResult) As Action(Of Form)
+        Return Sub(window) window.DialogResult = result
+    End Function
+
+    ''' <summary>
+    ''' Types the path into the file dialog's file name box and clicks Open.
+    ''' </summary>
+    Public Shared Function ChooseFile(ByVal path As String) As Action(Of Form)
+        Return Sub(window)
+                   window.Controls.OfType(Of ComboBox)().First(Function(box) box.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+                   window.Controls.OfType(Of Button)().First(Function(button) button.Text = "Open").PerformClick()
+               End Sub
+    End Function
+
+    Private Sub Check(ByVal sender As Object, ByVal e As EventArgs)
+        For Each window As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If window.Modal AndAlso window.Visible AndAlso Not mAnswered.Contains(window) Then
+                mAnswered.Add(window)
+                Dim text = window.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                Said.Add(If(text Is Nothing, window.Text, CStr(text.GetValue(window))))
+                If mAnswers.Count = 0 Then
+                    window.DialogResult = DialogResult.Cancel
+                Else
+                    mAnswers.Dequeue()(window)
+                End If
+                Return
+            End If
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        mtmrCheck.Dispose()
+    End Sub
+
+End Class
