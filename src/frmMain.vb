@@ -2016,11 +2016,11 @@ Err_subProcess05:
             stmBinFile.Read(bytData, 0, 256)
 
             ' lngBinDataSize counts the file bytes taken so far, starting at 48 to cover the
-            ' header. Once it passes glngBinSize, the remaining slots are filled with 255.
+            ' header. Once it reaches glngBinSize, the remaining slots are filled with 255.
             ' Example: a file of 48 + 1000 bytes fills blocks 0 to 2 completely and block 3
             ' partly, and blocks 4 to 511 hold only 255.
             For i As Long = 0 To 255
-                If lngBinDataSize <= glngBinSize Then
+                If lngBinDataSize < glngBinSize Then
                     gbytBinData(intJ, i) = bytData(i)
                     lngBinDataSize = lngBinDataSize + 1
                 Else
@@ -2797,7 +2797,11 @@ Err_subProcess05:
                 Next intL
 
                 gbytSendData(258) = cFunc.funupSumCheckD(gbytSendData)
-                gbytSendData(259) = &H17S
+                If intK = &H1FFS Then
+                    gbytSendData(259) = 3
+                Else
+                    gbytSendData(259) = &H17S
+                End If
 
                 gbytCommStatus = 1
                 tmrComm.Interval = 100
@@ -2845,9 +2849,6 @@ Err_subProcess05:
 
                 If gbytCommStatus = 0 Then
                     intK = intK + 1
-                    If intK = &H1FFS Then
-                        gbytSendData(259) = 3
-                    End If
                     If intK = &H200S Then
                         gbytCommStatus = 5
                     End If
