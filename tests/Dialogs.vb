@@ -1,14 +1,15 @@
 ''' <summary>
 ''' Answers the modal windows the program opens while a test runs, as a user would: a timer on the
-''' test's thread hands each new modal window to the next answer in line, and records what the
-''' window said (a message box's text, else the window's title). A window with no answer left is
-''' cancelled.
+''' test's thread (a clock posting to it) hands each new modal window to the next answer in line,
+''' and records what the window said (a message box's text, else the window's title). A window
+''' with no answer left is cancelled.
 ''' </summary>
 Friend Class Dialogs
     Implements IDisposable
 
     Public ReadOnly Said As New List(Of String)
-    Private ReadOnly mtmrCheck As New Timer With {.Interval = 100}
+    Private ReadOnly mobjTestThread As New WindowsFormsSynchronizationContext
+    Private ReadOnly mtmrCheck As Threading.Timer
     Private ReadOnly mAnswers As New Queue(Of Action(Of Form))
     Private ReadOnly mAnswered As New List(Of Form)
 
@@ -16,8 +17,7 @@ Friend Class Dialogs
         For Each answer In answers
             mAnswers.Enqueue(answer)
         Next
-        AddHandler mtmrCheck.Tick, AddressOf Check
-        mtmrCheck.Start()
+        mtmrCheck = New Threading.Timer(Sub() mobjTestThread.Post(AddressOf Check, Nothing), Nothing, 100, 100)
     End Sub
 
     Public Shared Function Click(ByVal result As DialogResult) As Action(Of Form)
@@ -34,7 +34,7 @@ Friend Class Dialogs
                End Sub
     End Function
 
-    Private Sub Check(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Check(ByVal state As Object)
         For Each window As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If window.Modal AndAlso window.Visible AndAlso Not mAnswered.Contains(window) Then
                 mAnswered.Add(window)
@@ -52,6 +52,12 @@ Friend Class Dialogs
 
     Public Sub Dispose() Implements IDisposable.Dispose
         mtmrCheck.Dispose()
+        mobjTestThread.Dispose()
+        ' Disposed here, not by Mono's finalizer, which fails on a form whose owner's fonts are
+        ' already finalized.
+        For Each window In mAnswered
+            window.Dispose()
+        Next
     End Sub
 
 End Class

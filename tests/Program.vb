@@ -11,10 +11,44 @@ Friend Module Program
     ''' </summary>
     Public Function Start(Optional ByVal locale As String = "en_US.UTF-8") As frmMain
         Environment.SetEnvironmentVariable("LC_ALL", locale)
+        DMSystem.Device = New DMSystem()
         Dim form As New frmMain
         form.Show()
         Return form
     End Function
+
+    ''' <summary>
+    ''' Opens frmMain with a version 1.3.0 update file of bodySize image bytes chosen, and the
+    ''' fastest update baud rate, so that step 5 is short.
+    ''' </summary>
+    Public Function StartUpdate(Optional ByVal bodySize As Integer = 1000) As frmMain
+        Dim form = Start()
+        form.cmbUpBaudRate.Text = "153600"
+        ChooseFile(form, FirmwareFile(1, 3, 0, bodySize))
+        Return form
+    End Function
+
+    ''' <summary>
+    ''' Chooses the update file with "...", answering the file dialog.
+    ''' </summary>
+    Public Sub ChooseFile(ByVal form As frmMain, ByVal path As String)
+        Using dialogs As New Dialogs(Dialogs.ChooseFile(path))
+            form.btnFWFileSel.PerformClick()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Clicks Next the given number of times. A window that opens meanwhile is cancelled and fails
+    ''' the test.
+    ''' </summary>
+    Public Sub ClickNext(ByVal form As frmMain, Optional ByVal times As Integer = 1)
+        Using dialogs As New Dialogs()
+            For i = 1 To times
+                form.btnNext.PerformClick()
+            Next
+            Assert.Empty(dialogs.Said)
+        End Using
+    End Sub
 
     ''' <summary>
     ''' Writes an update file: the 48-byte header with the marker and the version bytes at 33, 35
