@@ -183,6 +183,12 @@ Public Class frmMain
         gblnFWNewChk = False
         gblnForce = False
         gblnDebug = False
+        ' Started with /debug, the parameter exchange is logged in frmDebug, shown beside this
+        ' window.
+        If Environment.GetCommandLineArgs().Contains("/debug") Then
+            gblnDebug = True
+            frmDebug.Show()
+        End If
 
         Call subProcess01()
 
