@@ -2512,7 +2512,8 @@ Err_subProcess05:
 
     ''' <summary>
     ''' Writes the image: one write command, then 512 data frames of 256 bytes, each acknowledged
-    ''' before the next is sent. A failed data frame sets &amp;H24, shown as error 36.
+    ''' before the next is sent. A failed write command or data frame sets &amp;H24, shown as error
+    ''' 36.
     ''' </summary>
     Private Function funWrite() As Byte
 
@@ -2565,10 +2566,12 @@ Err_subProcess05:
                         Else
                             gbytErrStatus = gbytRecvData(2)
                             gbytCommStatus = 10
+                            gbytProcessErr = &H24S
                         End If
                     Else
                         gbytErrStatus = 7
                         gbytCommStatus = 10
+                        gbytProcessErr = &H24S
                     End If
 
             End Select

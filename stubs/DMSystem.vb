@@ -36,6 +36,10 @@ Public Class DMSystem
     ''' for none. Only a test sets it.
     ''' </summary>
     Public NoisyCommand As Integer = -1
+    ''' <summary>
+    ''' While set, the flash refuses programming with RES_ERR_Protect. Only a test sets it.
+    ''' </summary>
+    Public WriteProtected As Boolean
 
     Private ReadOnly mstrStateFile As String
     Private ReadOnly mbytInput As New List(Of Byte)
@@ -272,10 +276,14 @@ Public Class DMSystem
                 Next
                 replies.Add(Status(500, RES_ACK))
             Case COM_Programming, COM_Verify
-                mbytPending = frame(2)
-                mintAddress = frame(3) * &H10000 + frame(4) * &H100 + frame(5)
-                mintEndAddress = frame(6) * &H10000 + frame(7) * &H100 + frame(8)
-                replies.Add(Status(5, RES_ACK))
+                If frame(2) = COM_Programming AndAlso WriteProtected Then
+                    replies.Add(Status(5, RES_ERR_Protect))
+                Else
+                    mbytPending = frame(2)
+                    mintAddress = frame(3) * &H10000 + frame(4) * &H100 + frame(5)
+                    mintEndAddress = frame(6) * &H10000 + frame(7) * &H100 + frame(8)
+                    replies.Add(Status(5, RES_ACK))
+                End If
             Case COM_SecuritySet
                 mbytPending = frame(2)
                 replies.Add(Status(5, RES_ACK))

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The communication log (frmDebug).
+''' The communication log (frmDebug) and the refused write command of step 5.
 ''' </summary>
 Public Class DebugLogTests
 
@@ -22,6 +22,20 @@ Public Class DebugLogTests
             log.btnClear.PerformClick()
             Assert.Equal("", log.txtComm.Text)
             log.btnClose.PerformClick()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ARefusedWriteCommandEndsStepFiveWithError36()
+        Using form = StartUpdate()
+            ClickNext(form, 3)
+            DMSystem.Device.WriteProtected = True
+            Using dialogs As New Dialogs(Dialogs.Click(DialogResult.OK))
+                form.btnNext.PerformClick()
+                Assert.StartsWith("The failure occurs when writing the firmware.", dialogs.Said.Single())
+            End Using
+            Assert.Equal(3, gbytProcessCnt)
+            Assert.DoesNotContain("The firmware update is completed.", form.txtInfo.Text)
         End Using
     End Sub
 
