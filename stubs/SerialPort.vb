@@ -14,7 +14,7 @@ Namespace Global.System.IO.Ports
         Inherits ComponentModel.Component
 
         Private mblnOpen As Boolean
-        Private mbytReceived As New Collections.Generic.List(Of Byte)
+        Private ReadOnly mbytReceived As New Collections.Generic.List(Of Byte)
         ''' <summary>
         ''' Answers on their way, each with the time it is in.
         ''' </summary>

@@ -64,7 +64,9 @@ Namespace Global.System.Windows.Forms
 
         Private Sub Elapsed(ByVal state As Object)
             SyncLock mtmrClock
-                mobjOwner.Post(AddressOf Fire, mintRound)
+                If mblnEnabled Then
+                    mobjOwner.Post(AddressOf Fire, mintRound)
+                End If
             End SyncLock
         End Sub
 
@@ -76,6 +78,17 @@ Namespace Global.System.Windows.Forms
                 mtmrClock.Change(mintInterval, Threading.Timeout.Infinite)
             End SyncLock
             RaiseEvent Tick(Me, EventArgs.Empty)
+        End Sub
+
+        Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+            If disposing Then
+                SyncLock mtmrClock
+                    Enabled = False
+                    mtmrClock.Dispose()
+                    mobjOwner.Dispose()
+                End SyncLock
+            End If
+            MyBase.Dispose(disposing)
         End Sub
 
     End Class
