@@ -52,9 +52,7 @@ Public Class DMSystem
 
     Public Sub New(Optional ByVal stateFile As String = Nothing)
         mstrStateFile = stateFile
-        For i = 0 To Flash.Length - 1
-            Flash(i) = &HFF
-        Next
+        EraseFlash()
         If stateFile <> "" AndAlso IO.File.Exists(stateFile) Then
             Dim bytState = IO.File.ReadAllBytes(stateFile)
             Array.Copy(bytState, Flash, Flash.Length)
@@ -140,6 +138,23 @@ Public Class DMSystem
         Return replies
     End Function
 
+    Private Sub EraseFlash()
+        For i = 0 To Flash.Length - 1
+            Flash(i) = &HFF
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The check byte of a parameter frame: the XOR of byte 5 up to the one before the last.
+    ''' </summary>
+    Private Shared Function ParameterCheck(ByVal frame() As Byte) As Byte
+        Dim bytCheck As Byte = 0
+        For i = 5 To frame.Length - 2
+            bytCheck = bytCheck Xor frame(i)
+        Next
+        Return bytCheck
+    End Function
+
     Private Function Spoiled(ByVal command As Byte) As Boolean
         If command = NoisyCommand Then
             NoisyCommand = -1
@@ -153,11 +168,7 @@ Public Class DMSystem
     ''' then the XOR of bytes 5 to 8 + length. A frame whose check fails gets no answer.
     ''' </summary>
     Private Sub ParameterFrame(ByVal frame() As Byte, ByVal replies As List(Of Reply))
-        Dim bytCheck As Byte = 0
-        For i = 5 To frame.Length - 2
-            bytCheck = bytCheck Xor frame(i)
-        Next
-        If bytCheck <> frame(frame.Length - 1) OrElse Spoiled(frame(5)) Then
+        If ParameterCheck(frame) <> frame(frame.Length - 1) OrElse Spoiled(frame(5)) Then
             Return
         End If
 
@@ -204,9 +215,7 @@ Public Class DMSystem
 
         Dim bytReply = New Byte() {&HFF, &HFF, &HFF, &HFF, &HFF, bytCommand, If(blnAccepted, 0, 1), frame(7), bytAnswer.Length}.
             Concat(bytAnswer).Concat(New Byte() {0}).ToArray()
-        For i = 5 To bytReply.Length - 2
-            bytReply(bytReply.Length - 1) = bytReply(bytReply.Length - 1) Xor bytReply(i)
-        Next
+        bytReply(bytReply.Length - 1) = ParameterCheck(bytReply)
         replies.Add(New Reply With {.Delay = 2, .Data = bytReply})
     End Sub
 
@@ -271,9 +280,7 @@ Public Class DMSystem
                     replies.Add(Status(5, RES_ERR_Parameter))
                 End If
             Case COM_ChipErase
-                For i = 0 To Flash.Length - 1
-                    Flash(i) = &HFF
-                Next
+                EraseFlash()
                 replies.Add(Status(500, RES_ACK))
             Case COM_Programming, COM_Verify
                 If frame(2) = COM_Programming AndAlso WriteProtected Then
