@@ -12,6 +12,7 @@ Friend Class Dialogs
     Private ReadOnly mtmrCheck As Threading.Timer
     Private ReadOnly mAnswers As New Queue(Of Action(Of Form))
     Private ReadOnly mAnswered As New List(Of Form)
+    Private mblnDisposed As Boolean
 
     Public Sub New(ByVal ParamArray answers() As Action(Of Form))
         For Each answer In answers
@@ -35,6 +36,9 @@ Friend Class Dialogs
     End Function
 
     Private Sub Check(ByVal state As Object)
+        If mblnDisposed Then
+            Return
+        End If
         For Each window As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If window.Modal AndAlso window.Visible AndAlso Not mAnswered.Contains(window) Then
                 mAnswered.Add(window)
@@ -51,8 +55,12 @@ Friend Class Dialogs
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        mtmrCheck.Dispose()
-        mobjTestThread.Dispose()
+        ' A check already posted to the test's thread must not answer the next test's windows.
+        Using stopped As New Threading.ManualResetEvent(False)
+            mtmrCheck.Dispose(stopped)
+            stopped.WaitOne()
+        End Using
+        mblnDisposed = True
         ' Disposed here, not by Mono's finalizer, which fails on a form whose owner's fonts are
         ' already finalized.
         For Each window In mAnswered
