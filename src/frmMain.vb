@@ -801,19 +801,19 @@ Public Class frmMain
         With spComm
             ' Port settings are applied before Open. The parameter exchange uses the selected comm
             ' rate with odd parity, 8 data bits and one stop bit.
-            .PortName = cmbCommPort.SelectedItem
-            .BaudRate = cmbCommBaudRate.SelectedItem
-            .Parity = IO.Ports.Parity.Odd
-            .DataBits = 8
-            .StopBits = IO.Ports.StopBits.One
-            .ReceivedBytesThreshold = 1
             Try
+                .PortName = cmbCommPort.SelectedItem
+                .BaudRate = cmbCommBaudRate.SelectedItem
+                .Parity = IO.Ports.Parity.Odd
+                .DataBits = 8
+                .StopBits = IO.Ports.StopBits.One
+                .ReceivedBytesThreshold = 1
                 .Open()
                 .DtrEnable = False
                 .RtsEnable = False
             Catch
-                ' An Open failure, such as a missing or busy port, ends the step with error 11 and
-                ' leaves the port closed.
+                ' A port that cannot be set or opened, such as none found by the search or a
+                ' missing or busy one, ends the step with error 11 and leaves the port closed.
                 gbytProcessErr = 11
                 Exit Sub
             End Try

@@ -14,6 +14,7 @@ Namespace Global.System.IO.Ports
         Inherits ComponentModel.Component
 
         Private mblnOpen As Boolean
+        Private mstrPortName As String = "COM1"
         Private ReadOnly mbytReceived As New Collections.Generic.List(Of Byte)
         ''' <summary>
         ''' Answers on their way, each with the time it is in.
@@ -29,7 +30,21 @@ Namespace Global.System.IO.Ports
             Call New Threading.Thread(AddressOf Deliver) With {.IsBackground = True}.Start()
         End Sub
 
-        Public Property PortName As String = "COM1"
+        ''' <summary>
+        ''' Like the framework's, refuses Nothing.
+        ''' </summary>
+        Public Property PortName As String
+            Get
+                Return mstrPortName
+            End Get
+            Set(ByVal value As String)
+                If value Is Nothing Then
+                    Throw New ArgumentNullException("PortName")
+                End If
+                mstrPortName = value
+            End Set
+        End Property
+
         Public Property BaudRate As Integer = 9600
         Public Property Parity As Parity = Parity.None
         Public Property DataBits As Integer = 8

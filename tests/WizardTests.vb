@@ -15,6 +15,21 @@ Public Class WizardTests
     End Sub
 
     <Fact>
+    Public Sub WithNoPortFoundReadingTheParametersEndsWithError11()
+        Environment.SetEnvironmentVariable("DMSTUB_PORT", "COM17")
+        Try
+            Using form = Start(), dialogs As New Dialogs(Dialogs.Click(DialogResult.OK))
+                Assert.Empty(form.cmbCommPort.Items)
+                form.btnNext.PerformClick()
+                Assert.StartsWith("Unable to initiate the communication.", dialogs.Said.Single())
+                Assert.Equal(0, gbytProcessCnt)
+            End Using
+        Finally
+            Environment.SetEnvironmentVariable("DMSTUB_PORT", Nothing)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AnOlderFileAsksBeforeTheUpdate()
         Using form = Start()
             ChooseFile(form, FirmwareFile(1, 2, 2))
