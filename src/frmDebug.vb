@@ -26,9 +26,9 @@ Public Class frmDebug
 
             txtComm.Text = DateTime.Now & " " & strText & vbCrLf & txtComm.Text
             mintRaw += 1
-        End If
 
-        Call txtComm.Refresh()
+            Call txtComm.Refresh()
+        End If
     End Sub
 
 

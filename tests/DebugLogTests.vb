@@ -19,6 +19,19 @@ Public Class DebugLogTests
             Assert.Equal({"7F", "01", "02", "04", "05", "06", "7F"}, frames("RECV << : "))
             Assert.Contains("RECV << : FF FF FF FF FF 01 00 00 08 44 4D 41 2D 31 35 31 31", log.txtComm.Text)
             Assert.Contains("RECV << : FF FF FF FF FF 02 00 00 06 31 32 33 34 35 20", log.txtComm.Text)
+            ' A line from the port's own thread, as a receive error writes it, touches the box only
+            ' on the window's thread.
+            Control.CheckForIllegalCrossThreadCalls = True
+            Try
+                Dim fromPort = Threading.Tasks.Task.Run(Sub() log.subTextUpdate("RERR << :"))
+                Do Until fromPort.IsCompleted
+                    Application.DoEvents()
+                Loop
+                fromPort.Wait()
+            Finally
+                Control.CheckForIllegalCrossThreadCalls = False
+            End Try
+            Assert.Contains("RERR << :", log.txtComm.Lines(0))
             log.btnClear.PerformClick()
             Assert.Equal("", log.txtComm.Text)
             log.btnClose.PerformClick()
