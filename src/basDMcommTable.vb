@@ -293,7 +293,7 @@ Module basDMcommTable
     Public Const gconERR34STR = "第5座標許容最大CCW"
     Public Const gconERR35 = &H10               '0b00010000
     Public Const gconERR35STR = "第6座標常用最大CW"
-    Public Const gconERR36 = &H10               '0b00010000
+    Public Const gconERR36 = &H20               '0b00100000
     Public Const gconERR36STR = "第6座標常用最大CCW"
     Public Const gconERR37 = &H40               '0b01000000
     Public Const gconERR37STR = "第6座標許容最大CW"
