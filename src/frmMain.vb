@@ -2963,7 +2963,10 @@ Err_subProcess05:
         gbytSendData(gbytSendData(1) + 3) = 3
 
         Dim intFirst As Integer = 0
-        gbytCommStatus = 1
+        ' The data frame goes out only once the command was accepted.
+        If gbytCommStatus = 0 Then
+            gbytCommStatus = 1
+        End If
         ' The first reply to the data frame has 4162 ms.
         tmrComm.Interval = 4162
         spComm.ReceivedBytesThreshold = 5
@@ -3034,6 +3037,7 @@ Err_subProcess05:
                 txtProcess.Text = gstrProcessStr & Chr(13) & Chr(10) & "Final setting completed"
             End If
             Application.DoEvents()
+            gstrProcessStr = txtProcess.Text
         End If
 
         If gbytUpErrCode = 0 Then
