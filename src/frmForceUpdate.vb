@@ -105,9 +105,9 @@ Public Class frmForceUpdate
     Private Sub btnSet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSet.Click
         Dim intCount As Integer
 
-        ' The designer caps txtSerial at 5 characters. This check still rejects shorter or
-        ' non-numeric entries.
-        If IsNumeric(Me.txtSerial.Text) = True Then
+        ' The designer caps txtSerial at 5 characters. This check still rejects shorter entries
+        ' and any character but the digits 0 to 9.
+        If IsNumeric(Me.txtSerial.Text) = True And Not Me.txtSerial.Text Like "*[!0-9]*" Then
             If Len(Me.txtSerial.Text) = 5 Then
                 ' Set model number
                 For intCount = 0 To 7
