@@ -7,22 +7,22 @@ Option Explicit On
 Public Class clsCommRecv
 
     Public Sub subCommRecv001()
-        Dim bytCount As Integer
+        Dim intCount As Integer
 
         ' A length other than 8 leaves gbytModel unchanged.
         If gbytRecvData(8) = 8 Then
-            For bytCount = 0 To 7
-                gbytModel(bytCount) = gbytRecvData(9 + bytCount)
+            For intCount = 0 To 7
+                gbytModel(intCount) = gbytRecvData(9 + intCount)
             Next
         End If
     End Sub
 
     Public Sub subCommRecv002()
-        Dim bytCount As Integer
+        Dim intCount As Integer
 
         If gbytRecvData(8) = 6 Then
-            For bytCount = 0 To 5
-                gbytSerial(bytCount) = gbytRecvData(9 + bytCount)
+            For intCount = 0 To 5
+                gbytSerial(intCount) = gbytRecvData(9 + intCount)
             Next
         End If
     End Sub

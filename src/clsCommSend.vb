@@ -81,7 +81,7 @@ Public Class clsCommSend
     End Sub
 
     Public Sub subCommSend127()
-        Dim lngCount As Integer
+        Dim intCount As Integer
         Dim strWork As String
 
         With gsdSend(gintSendArray)
@@ -102,8 +102,8 @@ Public Class clsCommSend
                     End If
                 End If
 
-                For lngCount = 1 To Len(strWork)
-                    .bytData(9 + lngCount) = Asc(Mid(strWork, lngCount, 1))
+                For intCount = 1 To Len(strWork)
+                    .bytData(9 + intCount) = Asc(Mid(strWork, intCount, 1))
                 Next
             Else
                 .bytData(8) = 0

@@ -65,7 +65,7 @@ Public Class clsFunc
         funUpSumCheck = bytWork2
     End Function
 
-    Public Function funupSumCheckD(ByVal bytCommData() As Byte) As Byte
+    Public Function funUpSumCheckD(ByVal bytCommData() As Byte) As Byte
         Dim bytWork1, bytWork2 As Byte
         Dim intSumCheck As Integer
         Dim intCount As Integer
@@ -84,7 +84,7 @@ Public Class clsFunc
             bytWork2 = bytWork1 + &H1
         End If
 
-        funupSumCheckD = bytWork2
+        funUpSumCheckD = bytWork2
     End Function
 
 End Class

@@ -3,13 +3,13 @@ Option Explicit On
 Public Class frmDebug
 
     ' Row count
-    Private mintRaw As Integer
+    Private mintRow As Integer
 
     Delegate Sub subTextUpdateDelegate(ByVal strText As String)
 
     Private Sub frmDebug_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Call txtComm.Clear()
-        mintRaw = 0
+        mintRow = 0
     End Sub
 
     Public Sub subTextUpdate(ByVal strText As String)
@@ -19,13 +19,13 @@ Public Class frmDebug
         Else
             ' After more than 100 (&H64) lines the box is emptied. New lines go on top, so the
             ' newest is always first.
-            If mintRaw > &H64 Then
+            If mintRow > &H64 Then
                 Call txtComm.Clear()
-                mintRaw = 0
+                mintRow = 0
             End If
 
             txtComm.Text = DateTime.Now & " " & strText & vbCrLf & txtComm.Text
-            mintRaw += 1
+            mintRow += 1
 
             Call txtComm.Refresh()
         End If
@@ -34,7 +34,7 @@ Public Class frmDebug
 
     Private Sub btnClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClear.Click
         Call txtComm.Clear()
-        mintRaw = 0
+        mintRow = 0
     End Sub
 
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click

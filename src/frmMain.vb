@@ -204,13 +204,13 @@ Public Class frmMain
     Public Sub subCommPortSearch()
 
         Dim i As Integer
-        Dim j As String
+        Dim strPortName As String
 
         On Error Resume Next
 
         ' The current name is saved because the probe loop overwrites spComm.PortName on every
         ' pass.
-        j = spComm.PortName
+        strPortName = spComm.PortName
         With cmbCommPort
             .BeginUpdate()
             For i = 0 To 15
@@ -224,7 +224,7 @@ Public Class frmMain
                 Err.Clear()
             Next
             .EndUpdate()
-            spComm.PortName = j
+            spComm.PortName = strPortName
             .SelectedIndex = 0
             ' Selects the saved port name if it was found; otherwise the first entry stays
             ' selected.
@@ -1847,15 +1847,15 @@ Err_subProcess05:
         ' nothing is written. The limit is a number of polls, not a time.
         spComm.RtsEnable = True
         Thread.Sleep(10)
-        Dim intWait As Byte = 0
+        Dim bytWait As Byte = 0
         Do While Not spComm.CtsHolding
             Application.DoEvents()
-            If intWait > 100 Then
+            If bytWait > 100 Then
                 gbytProcessErr = 13
                 gbytCommCode = 5
                 Exit Do
             End If
-            intWait += 1
+            bytWait += 1
         Loop
         If gbytCommCode <> 5 Then
             spComm.Write(gsdSend(gintSendCnt).bytData, 0, bytSendSize)
@@ -1928,24 +1928,24 @@ Err_subProcess05:
     Public Sub subParaCommRecv()
 
         Dim j As Integer
-        Dim u As Byte
-        Dim bytRecvSize As Integer
-        Dim bytBuffet() As Byte
+        Dim bytLastPos As Byte
+        Dim intRecvSize As Integer
+        Dim bytBuffer() As Byte
 
-        bytRecvSize = spComm.BytesToRead
-        ReDim bytBuffet(bytRecvSize)
-        spComm.Read(bytBuffet, 0, bytRecvSize)
+        intRecvSize = spComm.BytesToRead
+        ReDim bytBuffer(intRecvSize)
+        spComm.Read(bytBuffer, 0, intRecvSize)
 
         ' Position 0 means a new reply, so the buffer is recreated; otherwise it grows to hold the
         ' new bytes.
         If gbytRecvPos = 0 Then
-            ReDim gbytRecvData(bytRecvSize - 1)
+            ReDim gbytRecvData(intRecvSize - 1)
         Else
-            ReDim Preserve gbytRecvData(UBound(gbytRecvData) + bytRecvSize)
+            ReDim Preserve gbytRecvData(UBound(gbytRecvData) + intRecvSize)
         End If
 
-        For j = 0 To bytRecvSize - 1
-            gbytRecvData(CInt(gbytRecvPos)) = bytBuffet(j)
+        For j = 0 To intRecvSize - 1
+            gbytRecvData(CInt(gbytRecvPos)) = bytBuffer(j)
             gbytRecvPos = gbytRecvPos + 1
         Next j
 
@@ -1953,8 +1953,8 @@ Err_subProcess05:
         ' complete once at least byte 8 + 10 bytes are in; for example, byte 8 = 3 needs 13 bytes.
         ' Anything still in the driver buffer is then discarded.
         If gbytRecvPos > 8 Then
-            u = gbytRecvData(8) + 9
-            If gbytRecvPos > u Then
+            bytLastPos = gbytRecvData(8) + 9
+            If gbytRecvPos > bytLastPos Then
                 gbytCommCode = 2
                 spComm.DiscardInBuffer()
             End If
@@ -2072,7 +2072,7 @@ Err_subProcess05:
     ''' </summary>
     Private Function funConnect() As Byte
 
-        Dim bytRecvData(0) As Byte
+        Dim bytSync(0) As Byte
         Dim intI As Integer
         Dim bytCheck As Byte
 
@@ -2109,11 +2109,11 @@ Err_subProcess05:
         Thread.Sleep(2)
         spComm.RtsEnable = True
 
-        bytRecvData(0) = 0
+        bytSync(0) = 0
         Thread.Sleep(150)
-        spComm.Write(bytRecvData, 0, 1)
+        spComm.Write(bytSync, 0, 1)
         Thread.Sleep(7)
-        spComm.Write(bytRecvData, 0, 1)
+        spComm.Write(bytSync, 0, 1)
         Thread.Sleep(7)
 
         ReDim gbytSendData(4)
@@ -2606,10 +2606,10 @@ Err_subProcess05:
                 Next
 
                 ' Data frame layout: byte 0 is 2 and byte 1 is 0, with image bytes at 2 to 257,
-                ' the checksum from funupSumCheckD at 258 and the trailer at 259, 260 bytes in
+                ' the checksum from funUpSumCheckD at 258 and the trailer at 259, 260 bytes in
                 ' all. The trailer is 3 on the last block (&H1FF = 511) and &H17 on every other
                 ' block.
-                gbytSendData(258) = cFunc.funupSumCheckD(gbytSendData)
+                gbytSendData(258) = cFunc.funUpSumCheckD(gbytSendData)
                 If intK = &H1FFS Then
                     gbytSendData(259) = 3
                 Else
@@ -2805,7 +2805,7 @@ Err_subProcess05:
                     gbytSendData(2 + intL) = gbytBinData(intK, intL)
                 Next intL
 
-                gbytSendData(258) = cFunc.funupSumCheckD(gbytSendData)
+                gbytSendData(258) = cFunc.funUpSumCheckD(gbytSendData)
                 If intK = &H1FFS Then
                     gbytSendData(259) = 3
                 Else
