@@ -1197,8 +1197,6 @@ Public Class frmMain
             gbytUpErrCode = funBaudrateSet()
         End If
         If gbytUpErrCode = 0 Then
-        End If
-        If gbytUpErrCode = 0 Then
             gbytUpErrCode = funChipErase()
         End If
         If gbytUpErrCode = 0 Then
@@ -1945,7 +1943,7 @@ Err_subProcess05:
         End If
 
         For j = 0 To intRecvSize - 1
-            gbytRecvData(CInt(gbytRecvPos)) = bytBuffer(j)
+            gbytRecvData(gbytRecvPos) = bytBuffer(j)
             gbytRecvPos = gbytRecvPos + 1
         Next j
 
@@ -1963,11 +1961,8 @@ Err_subProcess05:
     End Sub
 
     Private Sub spComm_ErrorReceived(ByVal sender As Object, ByVal e As System.IO.Ports.SerialErrorReceivedEventArgs) Handles spComm.ErrorReceived
-        Dim strRecvData As String
-
         If gblnDebug = True Then
-            strRecvData = "RERR << :"
-            frmDebug.subTextUpdate(strRecvData)
+            frmDebug.subTextUpdate("RERR << :")
             gbytCommCode = 4
         End If
     End Sub
@@ -1981,7 +1976,6 @@ Err_subProcess05:
 
         Dim bytData(255) As Byte
         Dim stmBinFile As System.IO.FileStream
-        Dim lngI As Long
         Dim intJ As Integer
 
         If gintLanguage = &H411S Then
@@ -1993,7 +1987,6 @@ Err_subProcess05:
 
         funHexRead = 0
         intJ = 0
-        lngI = 0
         Dim lngBinDataSize As Long = 48
 
         prgProcess.Maximum = 512
@@ -2018,7 +2011,6 @@ Err_subProcess05:
                 txtProcess.Text = "Now reading BIN file : " & intJ & " Block"
             End If
 
-            lngI = lngI + 1
             stmBinFile.Read(bytData, 0, 256)
 
             ' lngBinDataSize counts the file bytes taken so far, starting at 48 to cover the
