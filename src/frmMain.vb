@@ -148,15 +148,15 @@ Public Class frmMain
 
         With cmbUpBaudRate
             .BeginUpdate()
-            .Items.Add("9600")
-            .Items.Add("19200")
-            .Items.Add("31250")
-            .Items.Add("38400")
-            .Items.Add("76800")
-            .Items.Add("153600")
+            .Items.Add(BAUD_STR0)
+            .Items.Add(BAUD_STR1)
+            .Items.Add(BAUD_STR2)
+            .Items.Add(BAUD_STR3)
+            .Items.Add(BAUD_STR4)
+            .Items.Add(BAUD_STR5)
             .EndUpdate()
-            ' Index 3 is "38400". funBaudrateSet sends SelectedIndex + 3 to the device, so the
-            ' order of these items matters.
+            ' Index 3 is BAUD_STR3. funBaudrateSet sends SelectedIndex + BAUD_9600 to the device, so
+            ' the order of these items matters.
             .SelectedIndex = 3
         End With
 
@@ -1258,7 +1258,7 @@ Public Class frmMain
 ' completes, so gbytUpErrCode stays 37 and every later stage is skipped. The port is still closed
 ' below, and error 30 is shown.
 Err_subProcess05:
-        gbytUpErrCode = 37
+        gbytUpErrCode = UPERR_CommPort
         gbytProcessErr = 30
         Resume Next
 
@@ -1989,7 +1989,7 @@ Err_subProcess05:
         intJ = 0
         Dim lngBinDataSize As Long = 48
 
-        prgProcess.Maximum = 512
+        prgProcess.Maximum = BLOCK_MAX
         prgProcess.Minimum = 0
 
         lblStatus02.Text = "HEX READ"
@@ -2002,7 +2002,7 @@ Err_subProcess05:
         ' Skips the header; only the bytes after it are written to the device.
         stmBinFile.Read(bytData, 0, 48)
 
-        For intJ = 0 To 511
+        For intJ = 0 To BLOCK_MAX - 1
             prgProcess.Value = intJ
 
             If gintLanguage = &H411S Then
@@ -2041,7 +2041,7 @@ Err_subProcess05:
         ' The 512 blocks hold 512 * 256 = 131072 bytes. A file longer than 48 + 131072 = 131120
         ' bytes leaves the counter below glngBinSize and is rejected with &H24 and error 22.
         If lngBinDataSize < glngBinSize Then
-            funHexRead = &H24S
+            funHexRead = UPERR_File
             gbytProcessErr = 22
         End If
 
@@ -2087,7 +2087,7 @@ Err_subProcess05:
             Application.DoEvents()
             If intI > 100 Then
                 gbytProcessErr = 31
-                funConnect = 126
+                funConnect = UPERR_Connect
                 Exit Function
             End If
             intI = intI + 1
@@ -2111,53 +2111,54 @@ Err_subProcess05:
         ReDim gbytSendData(4)
         ReDim gbytRecvData(4)
 
-        gbytSendData(0) = 1
-        gbytSendData(1) = 1
-        gbytSendData(2) = 0
-        ' Command frame layout: byte 0 is 1 and byte 1 is the payload length, with the payload
-        ' from byte 2, the checksum at index byte 1 + 2 and the value 3 after it. Here the length
-        ' is 1, so the checksum goes to index 3 and the frame is 5 bytes.
+        gbytSendData(0) = SOH
+        gbytSendData(1) = LEN_Reset
+        gbytSendData(2) = COM_Reset
+        ' Command frame layout: byte 0 is SOH and byte 1 is the payload length, with the payload
+        ' from byte 2, the checksum at index byte 1 + 2 and ETX after it. Here the length is 1,
+        ' so the checksum goes to index 3 and the frame is 5 bytes.
         gbytSendData(gbytSendData(1) + 2) = cFunc.funUpSumCheck(gbytSendData)
-        gbytSendData(gbytSendData(1) + 3) = 3
-        gbytCommStatus = 1
+        gbytSendData(gbytSendData(1) + 3) = ETX
+        gbytCommStatus = COMM_SEND
 
         tmrComm.Interval = 3000
         ' The reply is 5 bytes, and the threshold makes DataReceived fire once all of it is in.
-        spComm.ReceivedBytesThreshold = 5
+        spComm.ReceivedBytesThreshold = STS_FRAME_LEN
 
-        ' Status 0 is success and 10 is failure; 20 also ends the loop. Status 2 waits for the
-        ' reply, and 4 means subFirmUpdateComm has stored one. A timeout moves status 2 to 10 in
-        ' subFirmUpdateInt.
-        Do Until (gbytCommStatus = 0) Or (gbytCommStatus = 10) Or (gbytCommStatus = 20)
+        ' COMM_NONE is success and COMM_ERR is failure; COMM_STOP also ends the loop. COMM_WAIT
+        ' waits for the reply, and COMM_RECV means subFirmUpdateComm has stored one. A timeout
+        ' moves COMM_WAIT to COMM_ERR in subFirmUpdateInt.
+        Do Until (gbytCommStatus = COMM_NONE) Or (gbytCommStatus = COMM_ERR) Or (gbytCommStatus = COMM_STOP)
             Select Case gbytCommStatus
-                Case 1
+                Case COMM_SEND
                     lblStatus02.Text = "RESET SEND"
-                    gbytSendKind = 0
+                    gbytSendKind = COMM_KIND_COM
                     spComm.Write(gbytSendData, 0, 5)
-                    gbytCommStatus = 2
+                    gbytCommStatus = COMM_WAIT
                     tmrComm.Enabled = True
-                Case 4
+                Case COMM_RECV
                     tmrComm.Enabled = False
 
                     lblStatus02.Text = "RESET RECV"
 
                     bytCheck = cFunc.funUpSumCheck(gbytRecvData)
-                    ' The reply's checksum is at index reply byte 1 + 2, and byte 2 = 6 means
-                    ' accepted.
+                    ' The reply's checksum is at index reply byte 1 + 2, and byte 2 = RES_ACK
+                    ' means accepted.
                     If bytCheck = gbytRecvData(gbytRecvData(1) + 2) Then
 
-                        If gbytRecvData(2) = 6 Then
-                            gbytCommStatus = 0
+                        If gbytRecvData(2) = RES_ACK Then
+                            gbytCommStatus = COMM_NONE
                         Else
 
                             ' Up to 16 retries after the first send, 17 sends in all. After that
-                            ' the step fails with &H20, shown by subProcessError as error 32.
+                            ' the step fails with UPERR_SendRetryOver (&H20), shown by
+                            ' subProcessError as error 32.
                             If gbytRetryCount < 16 Then
-                                gbytCommStatus = 1
+                                gbytCommStatus = COMM_SEND
                                 gbytRetryCount = gbytRetryCount + 1
                             Else
-                                gbytErrStatus = &H20S
-                                gbytCommStatus = 10
+                                gbytErrStatus = UPERR_SendRetryOver
+                                gbytCommStatus = COMM_ERR
                                 gbytProcessErr = &H20S
                             End If
                         End If
@@ -2165,10 +2166,10 @@ Err_subProcess05:
                     Else
                         If gbytRetryCount < 16 Then
                             gbytRetryCount = gbytRetryCount + 1
-                            gbytCommStatus = 1
+                            gbytCommStatus = COMM_SEND
                         Else
-                            gbytErrStatus = &H20S
-                            gbytCommStatus = 10
+                            gbytErrStatus = UPERR_SendRetryOver
+                            gbytCommStatus = COMM_ERR
                             gbytProcessErr = &H20S
                         End If
 
@@ -2205,7 +2206,7 @@ Err_subProcess05:
     ''' <summary>
     ''' Sends one 9-byte command: length 5, checksum at index 7, the value 3 at index 8. There is no
     ''' retry: a bad reply or checksum ends the step with &amp;H22, shown as error 34, and a bad
-    ''' checksum sets status 7.
+    ''' checksum sets UPERR_CheckSum.
     ''' </summary>
     Private Function funFreqSet() As Byte
 
@@ -2223,34 +2224,34 @@ Err_subProcess05:
         ReDim gbytSendData(8)
         ReDim gbytRecvData(4)
 
-        gbytSendData(0) = 1
-        gbytSendData(1) = 5
-        gbytSendData(2) = 144
+        gbytSendData(0) = SOH
+        gbytSendData(1) = LEN_OscillatingFrequencySet
+        gbytSendData(2) = COM_OscillatingFrequencySet
         gbytSendData(3) = 4
         gbytSendData(4) = 9
         gbytSendData(5) = 1
         gbytSendData(6) = 4
 
         gbytSendData(gbytSendData(1) + 2) = cFunc.funUpSumCheck(gbytSendData)
-        gbytSendData(gbytSendData(1) + 3) = 3
+        gbytSendData(gbytSendData(1) + 3) = ETX
 
-        gbytCommStatus = 1
+        gbytCommStatus = COMM_SEND
 
         tmrComm.Interval = 3000
-        spComm.ReceivedBytesThreshold = 5
+        spComm.ReceivedBytesThreshold = STS_FRAME_LEN
 
-        Do Until (gbytCommStatus = 0) Or (gbytCommStatus = 10) Or (gbytCommStatus = 20)
+        Do Until (gbytCommStatus = COMM_NONE) Or (gbytCommStatus = COMM_ERR) Or (gbytCommStatus = COMM_STOP)
 
             Select Case gbytCommStatus
 
-                Case 1
+                Case COMM_SEND
                     lblStatus02.Text = "OFS SEND"
-                    gbytSendKind = 0
+                    gbytSendKind = COMM_KIND_COM
                     Thread.Sleep(1)
                     spComm.Write(gbytSendData, 0, 9)
-                    gbytCommStatus = 2
+                    gbytCommStatus = COMM_WAIT
                     tmrComm.Enabled = True
-                Case 4
+                Case COMM_RECV
 
                     Dim bytCheck As Byte
 
@@ -2258,16 +2259,16 @@ Err_subProcess05:
 
                     bytCheck = cFunc.funUpSumCheck(gbytRecvData)
                     If bytCheck = gbytRecvData(gbytRecvData(1) + 2) Then
-                        If gbytRecvData(2) = 6 Then
-                            gbytCommStatus = 0
+                        If gbytRecvData(2) = RES_ACK Then
+                            gbytCommStatus = COMM_NONE
                         Else
                             gbytErrStatus = gbytRecvData(2)
-                            gbytCommStatus = 10
+                            gbytCommStatus = COMM_ERR
                             gbytProcessErr = &H22S
                         End If
                     Else
-                        gbytErrStatus = 7
-                        gbytCommStatus = 10
+                        gbytErrStatus = UPERR_CheckSum
+                        gbytCommStatus = COMM_ERR
                         gbytProcessErr = &H22S
                     End If
 
@@ -2314,23 +2315,23 @@ Err_subProcess05:
         ReDim gbytSendData(5)
         ReDim gbytRecvData(4)
 
-        gbytSendData(0) = 1
-        gbytSendData(1) = 2
-        gbytSendData(2) = &H9AS
-        ' The device is sent the combo index plus 3, so the item order in cmbUpBaudRate is part of
-        ' the exchange. Selecting 38400 (index 3) sends 6, and inserting or reordering items
-        ' changes the value sent for every later entry.
-        gbytSendData(3) = cmbUpBaudRate.SelectedIndex + 3
+        gbytSendData(0) = SOH
+        gbytSendData(1) = LEN_BaudRateSet
+        gbytSendData(2) = COM_BaudRateSet
+        ' The device is sent the combo index plus BAUD_9600, so the item order in cmbUpBaudRate is
+        ' part of the exchange. Selecting 38400 (index 3) sends BAUD_38400, and inserting or
+        ' reordering items changes the value sent for every later entry.
+        gbytSendData(3) = cmbUpBaudRate.SelectedIndex + BAUD_9600
         gbytSendData(gbytSendData(1) + 2) = cFunc.funUpSumCheck(gbytSendData)
-        gbytSendData(gbytSendData(1) + 3) = 3
-        gbytCommStatus = 1
-        gbytSendKind = 0
+        gbytSendData(gbytSendData(1) + 3) = ETX
+        gbytCommStatus = COMM_SEND
+        gbytSendKind = COMM_KIND_COM
 
-        spComm.ReceivedBytesThreshold = 5
+        spComm.ReceivedBytesThreshold = STS_FRAME_LEN
         Thread.Sleep(1)
         spComm.Write(gbytSendData, 0, 6)
 
-        gbytCommStatus = 2
+        gbytCommStatus = COMM_WAIT
         ' The port keeps its old rate for 1.5 s after the request. It then takes the selected item
         ' text as its new rate, and the 5-byte check frame below goes out at that rate.
         Thread.Sleep(1500)
@@ -2339,51 +2340,51 @@ Err_subProcess05:
         ReDim gbytSendData(4)
         ReDim gbytRecvData(4)
 
-        gbytSendData(0) = 1
-        gbytSendData(1) = 1
-        gbytSendData(2) = 0
+        gbytSendData(0) = SOH
+        gbytSendData(1) = LEN_Reset
+        gbytSendData(2) = COM_Reset
         gbytSendData(gbytSendData(1) + 2) = cFunc.funUpSumCheck(gbytSendData)
-        gbytSendData(gbytSendData(1) + 3) = 3
-        gbytCommStatus = 1
+        gbytSendData(gbytSendData(1) + 3) = ETX
+        gbytCommStatus = COMM_SEND
 
         tmrComm.Interval = 3000
-        spComm.ReceivedBytesThreshold = 5
+        spComm.ReceivedBytesThreshold = STS_FRAME_LEN
 
-        Do Until (gbytCommStatus = 0) Or (gbytCommStatus = 10) Or (gbytCommStatus = 20)
+        Do Until (gbytCommStatus = COMM_NONE) Or (gbytCommStatus = COMM_ERR) Or (gbytCommStatus = COMM_STOP)
             Select Case gbytCommStatus
-                Case 1
+                Case COMM_SEND
                     lblStatus02.Text = "BAUDRATE SEND"
-                    gbytSendKind = 0
+                    gbytSendKind = COMM_KIND_COM
                     Thread.Sleep(1)
                     spComm.Write(gbytSendData, 0, 5)
-                    gbytCommStatus = 2
+                    gbytCommStatus = COMM_WAIT
                     tmrComm.Enabled = True
-                Case 4
+                Case COMM_RECV
                     Dim bytCheck As Byte
 
                     lblStatus02.Text = "BAUDRATE RECV"
 
                     bytCheck = cFunc.funUpSumCheck(gbytRecvData)
                     If bytCheck = gbytRecvData(gbytRecvData(1) + 2) Then
-                        If gbytRecvData(2) = 6 Then
-                            gbytCommStatus = 0
+                        If gbytRecvData(2) = RES_ACK Then
+                            gbytCommStatus = COMM_NONE
                         Else
                             If gbytRetryCount < 16 Then                             'RETRY処理
-                                gbytCommStatus = 1
+                                gbytCommStatus = COMM_SEND
                                 gbytRetryCount = gbytRetryCount + 1                 'リトライカウントのインクリメント
                             Else
-                                gbytErrStatus = &H20S
-                                gbytCommStatus = 10
+                                gbytErrStatus = UPERR_SendRetryOver
+                                gbytCommStatus = COMM_ERR
                                 gbytProcessErr = &H20S
                             End If
                         End If
                     Else
                         If gbytRetryCount < 16 Then                             'RETRY処理
-                            gbytCommStatus = 1
+                            gbytCommStatus = COMM_SEND
                             gbytRetryCount = gbytRetryCount + 1                 'リトライカウントのインクリメント
                         Else
-                            gbytErrStatus = &H20S
-                            gbytCommStatus = 10
+                            gbytErrStatus = UPERR_SendRetryOver
+                            gbytCommStatus = COMM_ERR
                             gbytProcessErr = &H20S
                         End If
                     End If
@@ -2434,28 +2435,28 @@ Err_subProcess05:
         ReDim gbytSendData(4)
         ReDim gbytRecvData(4)
 
-        gbytSendData(0) = 1
-        gbytSendData(1) = 1
-        gbytSendData(2) = 32
+        gbytSendData(0) = SOH
+        gbytSendData(1) = LEN_ChipErase
+        gbytSendData(2) = COM_ChipErase
         gbytSendData(gbytSendData(1) + 2) = cFunc.funUpSumCheck(gbytSendData)
-        gbytSendData(gbytSendData(1) + 3) = 3
-        gbytCommStatus = 1
+        gbytSendData(gbytSendData(1) + 3) = ETX
+        gbytCommStatus = COMM_SEND
 
         ' &HFFFF gives the erase 65535 ms, about 65.5 s, before the reply times out.
         tmrComm.Interval = &HFFFF
-        spComm.ReceivedBytesThreshold = 5
+        spComm.ReceivedBytesThreshold = STS_FRAME_LEN
 
-        Do Until (gbytCommStatus = 0) Or (gbytCommStatus = 10) Or (gbytCommStatus = 20)
+        Do Until (gbytCommStatus = COMM_NONE) Or (gbytCommStatus = COMM_ERR) Or (gbytCommStatus = COMM_STOP)
 
             Select Case gbytCommStatus
-                Case 1
+                Case COMM_SEND
                     lblStatus02.Text = "CHIP ERASE SEND"
-                    gbytSendKind = 0
+                    gbytSendKind = COMM_KIND_COM
                     Thread.Sleep(1)
                     spComm.Write(gbytSendData, 0, 5)
-                    gbytCommStatus = 2
+                    gbytCommStatus = COMM_WAIT
                     tmrComm.Enabled = True
-                Case 4
+                Case COMM_RECV
                     tmrComm.Enabled = False
 
                     Dim bytCheck As Byte
@@ -2464,16 +2465,16 @@ Err_subProcess05:
 
                     bytCheck = cFunc.funUpSumCheck(gbytRecvData)
                     If bytCheck = gbytRecvData(gbytRecvData(1) + 2) Then
-                        If gbytRecvData(2) = 6 Then
-                            gbytCommStatus = 0
+                        If gbytRecvData(2) = RES_ACK Then
+                            gbytCommStatus = COMM_NONE
                         Else
                             gbytErrStatus = gbytRecvData(2)
-                            gbytCommStatus = 10
+                            gbytCommStatus = COMM_ERR
                             gbytProcessErr = &H23S
                         End If
                     Else
-                        gbytErrStatus = 7
-                        gbytCommStatus = 10
+                        gbytErrStatus = UPERR_CheckSum
+                        gbytCommStatus = COMM_ERR
                         gbytProcessErr = &H23S
                     End If
             End Select
@@ -2519,9 +2520,9 @@ Err_subProcess05:
         ReDim gbytSendData(10)
         ReDim gbytRecvData(4)
 
-        gbytSendData(0) = 1
-        gbytSendData(1) = 7
-        gbytSendData(2) = &H40S
+        gbytSendData(0) = SOH
+        gbytSendData(1) = LEN_Programming
+        gbytSendData(2) = COM_Programming
         gbytSendData(3) = 0
         gbytSendData(4) = 0
         gbytSendData(5) = 0
@@ -2529,40 +2530,40 @@ Err_subProcess05:
         gbytSendData(7) = 255
         gbytSendData(8) = 255
         gbytSendData(gbytSendData(1) + 2) = cFunc.funUpSumCheck(gbytSendData)
-        gbytSendData(gbytSendData(1) + 3) = 3
-        gbytCommStatus = 1
+        gbytSendData(gbytSendData(1) + 3) = ETX
+        gbytCommStatus = COMM_SEND
 
         tmrComm.Interval = 3000
-        spComm.ReceivedBytesThreshold = 5
+        spComm.ReceivedBytesThreshold = STS_FRAME_LEN
 
-        Do Until (gbytCommStatus = 0) Or (gbytCommStatus = 10)
+        Do Until (gbytCommStatus = COMM_NONE) Or (gbytCommStatus = COMM_ERR)
 
             Select Case gbytCommStatus
 
-                Case 1
+                Case COMM_SEND
                     lblStatus02.Text = "WRITE CMD SEND"
-                    gbytSendKind = 0
+                    gbytSendKind = COMM_KIND_COM
                     Thread.Sleep(1)
                     spComm.Write(gbytSendData, 0, 11)
-                    gbytCommStatus = 2
+                    gbytCommStatus = COMM_WAIT
                     tmrComm.Enabled = True
-                Case 4
+                Case COMM_RECV
 
                     Dim bytCheck As Byte
 
                     lblStatus02.Text = "WRITE CMD RECV"
                     bytCheck = cFunc.funUpSumCheck(gbytRecvData)
                     If bytCheck = gbytRecvData(gbytRecvData(1) + 2) Then
-                        If gbytRecvData(2) = 6 Then
-                            gbytCommStatus = 0
+                        If gbytRecvData(2) = RES_ACK Then
+                            gbytCommStatus = COMM_NONE
                         Else
                             gbytErrStatus = gbytRecvData(2)
-                            gbytCommStatus = 10
+                            gbytCommStatus = COMM_ERR
                             gbytProcessErr = &H24S
                         End If
                     Else
-                        gbytErrStatus = 7
-                        gbytCommStatus = 10
+                        gbytErrStatus = UPERR_CheckSum
+                        gbytCommStatus = COMM_ERR
                         gbytProcessErr = &H24S
                     End If
 
@@ -2572,13 +2573,13 @@ Err_subProcess05:
 
         Loop
 
-        If gbytCommStatus = 0 Then
+        If gbytCommStatus = COMM_NONE Then
 
             ' intK starts at 0, the default for a new Integer local.
             Dim intK As Integer
             Dim intL As Integer
 
-            Do While gbytCommStatus = 0
+            Do While gbytCommStatus = COMM_NONE
 
                 prgProcess.Value = intK
 
@@ -2590,41 +2591,41 @@ Err_subProcess05:
 
                 ReDim gbytSendData(259)
                 ReDim gbytRecvData(5)
-                gbytSendData(0) = 2
-                gbytSendData(1) = 0
+                gbytSendData(0) = STX
+                gbytSendData(1) = LEN_Data
 
                 For intL = 0 To 255
                     gbytSendData(2 + intL) = gbytBinData(intK, intL)
                 Next
 
-                ' Data frame layout: byte 0 is 2 and byte 1 is 0, with image bytes at 2 to 257,
-                ' the checksum from funUpSumCheckD at 258 and the trailer at 259, 260 bytes in
-                ' all. The trailer is 3 on the last block (&H1FF = 511) and &H17 on every other
-                ' block.
+                ' Data frame layout: byte 0 is STX and byte 1 is LEN_Data (0), with image bytes at
+                ' 2 to 257, the checksum from funUpSumCheckD at 258 and the trailer at 259, 260
+                ' bytes in all. The trailer is ETX on the last block and ETB on every other block.
                 gbytSendData(258) = cFunc.funUpSumCheckD(gbytSendData)
-                If intK = &H1FFS Then
-                    gbytSendData(259) = 3
+                If intK = BLOCK_MAX - 1 Then
+                    gbytSendData(259) = ETX
                 Else
-                    gbytSendData(259) = &H17S
+                    gbytSendData(259) = ETB
                 End If
 
-                gbytCommStatus = 1
-                ' Each block has 318 ms for its 6-byte reply, and bytes 2 and 3 must both be 6.
+                gbytCommStatus = COMM_SEND
+                ' Each block has 318 ms for its 6-byte reply, and bytes 2 and 3 must both be
+                ' RES_ACK.
                 tmrComm.Interval = 318
-                spComm.ReceivedBytesThreshold = 6
+                spComm.ReceivedBytesThreshold = DAT_FRAME_LEN
 
-                Do Until (gbytCommStatus = 0) Or (gbytCommStatus = 10) Or (gbytCommStatus = 20)
+                Do Until (gbytCommStatus = COMM_NONE) Or (gbytCommStatus = COMM_ERR) Or (gbytCommStatus = COMM_STOP)
 
                     Select Case gbytCommStatus
 
-                        Case 1
+                        Case COMM_SEND
                             lblStatus02.Text = "WRITE DATA SEND"
-                            gbytSendKind = 1
+                            gbytSendKind = COMM_KIND_DATA
                             Thread.Sleep(1)
                             spComm.Write(gbytSendData, 0, 260)
-                            gbytCommStatus = 2
+                            gbytCommStatus = COMM_WAIT
                             tmrComm.Enabled = True
-                        Case 4
+                        Case COMM_RECV
 
                             Dim bytCheck As Byte
 
@@ -2632,55 +2633,55 @@ Err_subProcess05:
                             lblStatus02.Text = "WRITE DATA RECV"
                             bytCheck = cFunc.funUpSumCheck(gbytRecvData)
                             If bytCheck = gbytRecvData(gbytRecvData(1) + 2) Then
-                                If gbytRecvData(2) = 6 Then
+                                If gbytRecvData(2) = RES_ACK Then
                                     ' The receive threshold tells apart the two replies to the
-                                    ' last block. It is 6 while waiting for the data reply and 5
-                                    ' for the extra reply that follows it.
-                                    If spComm.ReceivedBytesThreshold = 6 Then
-                                        If gbytRecvData(3) = 6 Then
-                                            If intK = &H1FFS Then
+                                    ' last block. It is DAT_FRAME_LEN while waiting for the data
+                                    ' reply and STS_FRAME_LEN for the extra reply that follows it.
+                                    If spComm.ReceivedBytesThreshold = DAT_FRAME_LEN Then
+                                        If gbytRecvData(3) = RES_ACK Then
+                                            If intK = BLOCK_MAX - 1 Then
                                                 ' After the data reply to the last block, one more
                                                 ' 5-byte reply is expected. The buffer and threshold
                                                 ' are resized for it, and it gets &H440 = 1088 ms.
-                                                ' When it arrives with byte 2 = 6, the threshold is
-                                                ' already 5, so the Else branch below ends the block
-                                                ' with status 0.
+                                                ' When it arrives with byte 2 = RES_ACK, the
+                                                ' threshold is already STS_FRAME_LEN, so the Else
+                                                ' branch below ends the block with COMM_NONE.
                                                 ReDim gbytRecvData(4)
-                                                spComm.ReceivedBytesThreshold = 5
+                                                spComm.ReceivedBytesThreshold = STS_FRAME_LEN
                                                 tmrComm.Interval = &H440S
                                                 tmrComm.Enabled = True
-                                                gbytCommStatus = 2
+                                                gbytCommStatus = COMM_WAIT
 
                                             Else
-                                                gbytCommStatus = 0
+                                                gbytCommStatus = COMM_NONE
                                             End If
                                         Else
                                             gbytErrStatus = gbytRecvData(2)
-                                            gbytCommStatus = 10
+                                            gbytCommStatus = COMM_ERR
                                             gbytProcessErr = &H24S
                                         End If
                                     Else
-                                        gbytCommStatus = 0
+                                        gbytCommStatus = COMM_NONE
                                     End If
                                 Else
                                     gbytErrStatus = gbytRecvData(2)
-                                    gbytCommStatus = 10
+                                    gbytCommStatus = COMM_ERR
                                     gbytProcessErr = &H24S
                                 End If
                             Else
-                                gbytErrStatus = 7
-                                gbytCommStatus = 10
+                                gbytErrStatus = UPERR_CheckSum
+                                gbytCommStatus = COMM_ERR
                                 gbytProcessErr = &H24S
                             End If
                     End Select
                     Application.DoEvents()
                 Loop
-                If gbytCommStatus = 0 Then
+                If gbytCommStatus = COMM_NONE Then
                     intK = intK + 1
-                    ' 512 blocks (&H200) match the 512 loaded by funHexRead. Status 5 ends the
-                    ' outer loop with gbytErrStatus still 0.
-                    If intK = &H200S Then
-                        gbytCommStatus = 5
+                    ' BLOCK_MAX blocks match those loaded by funHexRead. COMM_END ends the outer
+                    ' loop with gbytErrStatus still 0.
+                    If intK = BLOCK_MAX Then
+                        gbytCommStatus = COMM_END
                     End If
                 End If
             Loop
@@ -2723,9 +2724,9 @@ Err_subProcess05:
         ReDim gbytSendData(10)
         ReDim gbytRecvData(4)
 
-        gbytSendData(0) = 1
-        gbytSendData(1) = 7
-        gbytSendData(2) = &H13S
+        gbytSendData(0) = SOH
+        gbytSendData(1) = LEN_Verify
+        gbytSendData(2) = COM_Verify
         gbytSendData(3) = 0
         gbytSendData(4) = 0
         gbytSendData(5) = 0
@@ -2733,22 +2734,22 @@ Err_subProcess05:
         gbytSendData(7) = 255
         gbytSendData(8) = 255
         gbytSendData(gbytSendData(1) + 2) = cFunc.funUpSumCheck(gbytSendData)
-        gbytSendData(gbytSendData(1) + 3) = 3
-        gbytCommStatus = 1
+        gbytSendData(gbytSendData(1) + 3) = ETX
+        gbytCommStatus = COMM_SEND
 
         tmrComm.Interval = 3000
-        spComm.ReceivedBytesThreshold = 5
+        spComm.ReceivedBytesThreshold = STS_FRAME_LEN
 
-        Do Until (gbytCommStatus = 0) Or (gbytCommStatus = 10) Or (gbytCommStatus = 20)
+        Do Until (gbytCommStatus = COMM_NONE) Or (gbytCommStatus = COMM_ERR) Or (gbytCommStatus = COMM_STOP)
             Select Case gbytCommStatus
-                Case 1
+                Case COMM_SEND
                     lblStatus02.Text = "VERIFY CMD SEND"
-                    gbytSendKind = 0
+                    gbytSendKind = COMM_KIND_COM
                     Thread.Sleep(1)
                     spComm.Write(gbytSendData, 0, 11)
-                    gbytCommStatus = 2
+                    gbytCommStatus = COMM_WAIT
                     tmrComm.Enabled = True
-                Case 4
+                Case COMM_RECV
 
                     Dim bytCheck As Byte
 
@@ -2756,29 +2757,29 @@ Err_subProcess05:
                     lblStatus02.Text = "VERIFY CMD RECV"
                     bytCheck = cFunc.funUpSumCheck(gbytRecvData)
                     If bytCheck = gbytRecvData(gbytRecvData(1) + 2) Then
-                        If gbytRecvData(2) = 6 Then
-                            gbytCommStatus = 0
+                        If gbytRecvData(2) = RES_ACK Then
+                            gbytCommStatus = COMM_NONE
                         Else
                             gbytErrStatus = gbytRecvData(2)
-                            gbytCommStatus = 10
+                            gbytCommStatus = COMM_ERR
                             gbytProcessErr = &H25S
                         End If
                     Else
-                        gbytErrStatus = 7
-                        gbytCommStatus = 10
+                        gbytErrStatus = UPERR_CheckSum
+                        gbytCommStatus = COMM_ERR
                         gbytProcessErr = &H25S
                     End If
             End Select
             Application.DoEvents()
         Loop
 
-        If gbytCommStatus = 0 Then
+        If gbytCommStatus = COMM_NONE Then
 
             Dim intK As Integer
             Dim intL As Integer
 
             intK = 0
-            Do While gbytCommStatus = 0
+            Do While gbytCommStatus = COMM_NONE
 
                 prgProcess.Value = intK
 
@@ -2790,35 +2791,35 @@ Err_subProcess05:
 
                 ReDim gbytSendData(259)
                 ReDim gbytRecvData(5)
-                gbytSendData(0) = 2
-                gbytSendData(1) = 0
+                gbytSendData(0) = STX
+                gbytSendData(1) = LEN_Data
 
                 For intL = 0 To 255
                     gbytSendData(2 + intL) = gbytBinData(intK, intL)
                 Next intL
 
                 gbytSendData(258) = cFunc.funUpSumCheckD(gbytSendData)
-                If intK = &H1FFS Then
-                    gbytSendData(259) = 3
+                If intK = BLOCK_MAX - 1 Then
+                    gbytSendData(259) = ETX
                 Else
-                    gbytSendData(259) = &H17S
+                    gbytSendData(259) = ETB
                 End If
 
-                gbytCommStatus = 1
+                gbytCommStatus = COMM_SEND
                 tmrComm.Interval = 100
-                spComm.ReceivedBytesThreshold = 6
-                Do Until (gbytCommStatus = 0) Or (gbytCommStatus = 10) Or (gbytCommStatus = 20)
+                spComm.ReceivedBytesThreshold = DAT_FRAME_LEN
+                Do Until (gbytCommStatus = COMM_NONE) Or (gbytCommStatus = COMM_ERR) Or (gbytCommStatus = COMM_STOP)
 
                     Select Case gbytCommStatus
 
-                        Case 1
+                        Case COMM_SEND
                             lblStatus02.Text = "VERIFY DATA SEND"
-                            gbytSendKind = 1
+                            gbytSendKind = COMM_KIND_DATA
                             Thread.Sleep(1)
                             spComm.Write(gbytSendData, 0, 260)
-                            gbytCommStatus = 2
+                            gbytCommStatus = COMM_WAIT
                             tmrComm.Enabled = True
-                        Case 4
+                        Case COMM_RECV
 
                             Dim bytCheck As Byte
 
@@ -2826,40 +2827,40 @@ Err_subProcess05:
                             lblStatus02.Text = "VERIFY DATA RECV"
                             bytCheck = cFunc.funUpSumCheck(gbytRecvData)
                             If bytCheck = gbytRecvData(gbytRecvData(1) + 2) Then
-                                If gbytRecvData(2) = 6 Then
-                                    If gbytRecvData(3) = 6 Then
-                                        gbytCommStatus = 0
+                                If gbytRecvData(2) = RES_ACK Then
+                                    If gbytRecvData(3) = RES_ACK Then
+                                        gbytCommStatus = COMM_NONE
                                     Else
                                         gbytErrStatus = gbytRecvData(2)
-                                        gbytCommStatus = 10
+                                        gbytCommStatus = COMM_ERR
                                         gbytProcessErr = &H25S
                                     End If
                                 Else
                                     gbytErrStatus = gbytRecvData(2)
-                                    gbytCommStatus = 10
+                                    gbytCommStatus = COMM_ERR
                                     gbytProcessErr = &H25S
                                 End If
                             Else
-                                gbytErrStatus = 7
-                                gbytCommStatus = 10
+                                gbytErrStatus = UPERR_CheckSum
+                                gbytCommStatus = COMM_ERR
                                 gbytProcessErr = &H25S
                             End If
                     End Select
                     Application.DoEvents()
                 Loop
 
-                If gbytCommStatus = 0 Then
+                If gbytCommStatus = COMM_NONE Then
                     intK = intK + 1
-                    If intK = &H200S Then
-                        gbytCommStatus = 5
+                    If intK = BLOCK_MAX Then
+                        gbytCommStatus = COMM_END
                     End If
                 End If
 
             Loop
 
-            ' The loop leaves status at 5 or 10; it is set back to 0, and the result comes from
-            ' gbytErrStatus.
-            gbytCommStatus = 0
+            ' The loop leaves COMM_END or COMM_ERR; the status is set back to COMM_NONE, and the
+            ' result comes from gbytErrStatus.
+            gbytCommStatus = COMM_NONE
 
         End If
 
@@ -2897,28 +2898,28 @@ Err_subProcess05:
         ReDim gbytSendData(6)
         ReDim gbytRecvData(4)
 
-        gbytSendData(0) = 1
-        gbytSendData(1) = 3
-        gbytSendData(2) = &HA0S
+        gbytSendData(0) = SOH
+        gbytSendData(1) = LEN_SecuritySet
+        gbytSendData(2) = COM_SecuritySet
         gbytSendData(3) = 0
         gbytSendData(4) = 0
         gbytSendData(gbytSendData(1) + 2) = cFunc.funUpSumCheck(gbytSendData)
-        gbytSendData(gbytSendData(1) + 3) = 3
-        gbytCommStatus = 1
+        gbytSendData(gbytSendData(1) + 3) = ETX
+        gbytCommStatus = COMM_SEND
 
         tmrComm.Interval = 3000
-        spComm.ReceivedBytesThreshold = 5
+        spComm.ReceivedBytesThreshold = STS_FRAME_LEN
 
-        Do Until (gbytCommStatus = 0) Or (gbytCommStatus = 10) Or (gbytCommStatus = 20)
+        Do Until (gbytCommStatus = COMM_NONE) Or (gbytCommStatus = COMM_ERR) Or (gbytCommStatus = COMM_STOP)
             Select Case gbytCommStatus
-                Case 1
+                Case COMM_SEND
                     lblStatus02.Text = "SECURITY SET btn SEND"
-                    gbytSendKind = 0
+                    gbytSendKind = COMM_KIND_COM
                     Thread.Sleep(1)
                     spComm.Write(gbytSendData, 0, 7)
-                    gbytCommStatus = 2
+                    gbytCommStatus = COMM_WAIT
                     tmrComm.Enabled = True
-                Case 4
+                Case COMM_RECV
 
                     Dim bytCheck As Byte
 
@@ -2927,16 +2928,16 @@ Err_subProcess05:
                     lblStatus02.Text = "SECURITY SET btn RECV"
                     bytCheck = cFunc.funUpSumCheck(gbytRecvData)
                     If bytCheck = gbytRecvData(gbytRecvData(1) + 2) Then
-                        If gbytRecvData(2) = 6 Then
-                            gbytCommStatus = 0
+                        If gbytRecvData(2) = RES_ACK Then
+                            gbytCommStatus = COMM_NONE
                         Else
                             gbytErrStatus = gbytRecvData(2)
-                            gbytCommStatus = 10
+                            gbytCommStatus = COMM_ERR
                             gbytProcessErr = &H22S
                         End If
                     Else
-                        gbytErrStatus = 7
-                        gbytCommStatus = 10
+                        gbytErrStatus = UPERR_CheckSum
+                        gbytCommStatus = COMM_ERR
                         gbytProcessErr = &H22S
                     End If
             End Select
@@ -2947,31 +2948,31 @@ Err_subProcess05:
         ReDim gbytSendData(5)
         ReDim gbytRecvData(4)
 
-        gbytSendData(0) = 2
+        gbytSendData(0) = STX
         gbytSendData(1) = 2
         gbytSendData(2) = &HF7S
         gbytSendData(3) = 0
         gbytSendData(gbytSendData(1) + 2) = cFunc.funUpSumCheck(gbytSendData)
-        gbytSendData(gbytSendData(1) + 3) = 3
+        gbytSendData(gbytSendData(1) + 3) = ETX
 
         Dim intFirst As Integer = 0
         ' The data frame goes out only once the command was accepted.
-        If gbytCommStatus = 0 Then
-            gbytCommStatus = 1
+        If gbytCommStatus = COMM_NONE Then
+            gbytCommStatus = COMM_SEND
         End If
         ' The first reply to the data frame has 4162 ms.
         tmrComm.Interval = 4162
-        spComm.ReceivedBytesThreshold = 5
-        Do Until (gbytCommStatus = 0) Or (gbytCommStatus = 10) Or (gbytCommStatus = 20)
+        spComm.ReceivedBytesThreshold = STS_FRAME_LEN
+        Do Until (gbytCommStatus = COMM_NONE) Or (gbytCommStatus = COMM_ERR) Or (gbytCommStatus = COMM_STOP)
             Select Case gbytCommStatus
-                Case 1
+                Case COMM_SEND
                     lblStatus02.Text = "SECURITY SET DATA SEND"
-                    gbytSendKind = 1
+                    gbytSendKind = COMM_KIND_DATA
                     Thread.Sleep(1)
                     spComm.Write(gbytSendData, 0, 6)
-                    gbytCommStatus = 2
+                    gbytCommStatus = COMM_WAIT
                     tmrComm.Enabled = True
-                Case 4
+                Case COMM_RECV
 
                     Dim bytCheck As Byte
 
@@ -2982,37 +2983,37 @@ Err_subProcess05:
                         lblStatus02.Text = "SECURITY SET DATA RECV1"
                         bytCheck = cFunc.funUpSumCheck(gbytRecvData)
                         If bytCheck = gbytRecvData(gbytRecvData(1) + 2) Then
-                            If gbytRecvData(2) = 6 Then
+                            If gbytRecvData(2) = RES_ACK Then
                                 ' Stopping and restarting the timer gives the second reply a full
                                 ' &H1061 = 4193 ms window.
                                 tmrComm.Enabled = False
                                 tmrComm.Interval = &H1061S
                                 tmrComm.Enabled = True
-                                gbytCommStatus = 2
+                                gbytCommStatus = COMM_WAIT
                             Else
                                 gbytErrStatus = gbytRecvData(2)
-                                gbytCommStatus = 10
+                                gbytCommStatus = COMM_ERR
                                 gbytProcessErr = &H22S
                             End If
                         Else
-                            gbytErrStatus = 7
-                            gbytCommStatus = 10
+                            gbytErrStatus = UPERR_CheckSum
+                            gbytCommStatus = COMM_ERR
                             gbytProcessErr = &H22S
                         End If
                     Else
                         lblStatus02.Text = "SECURITY SET DATA RECV2"
                         bytCheck = cFunc.funUpSumCheck(gbytRecvData)
                         If bytCheck = gbytRecvData(gbytRecvData(1) + 2) Then
-                            If gbytRecvData(2) = 6 Then
-                                gbytCommStatus = 0
+                            If gbytRecvData(2) = RES_ACK Then
+                                gbytCommStatus = COMM_NONE
                             Else
                                 gbytErrStatus = gbytRecvData(2)
-                                gbytCommStatus = 10
+                                gbytCommStatus = COMM_ERR
                                 gbytProcessErr = &H22S
                             End If
                         Else
-                            gbytErrStatus = 7
-                            gbytCommStatus = 10
+                            gbytErrStatus = UPERR_CheckSum
+                            gbytCommStatus = COMM_ERR
                             gbytProcessErr = &H22S
                         End If
                     End If
@@ -3044,40 +3045,40 @@ Err_subProcess05:
 
         If gintLanguage = &H411S Then
             Select Case gbytUpErrCode
-                Case 0
-                Case &H24S
+                Case UPERR_NONE
+                Case UPERR_File
                     MsgBox("BINファイルが開けません。", MsgBoxStyle.OkOnly, "Error")
-                Case &H1FS
+                Case UPERR_SendTimeOut
                     MsgBox("送信タイムアウトしました。", MsgBoxStyle.OkOnly, "Error")
-                Case &H20S
+                Case UPERR_SendRetryOver
                     MsgBox("送信リトライ回数が16回を超えました。", MsgBoxStyle.OkOnly, "Error")
-                Case &H21S
+                Case UPERR_RecvTimeOut
                     MsgBox("受信タイムアウトしました。", MsgBoxStyle.OkOnly, "Error")
-                Case &H22S
+                Case UPERR_RecvRetryOver
                     MsgBox("受信リトライ回数が16回を超えました。", MsgBoxStyle.OkOnly, "Error")
-                Case &H7S
+                Case UPERR_CheckSum
                     MsgBox("チェック・サム値が異常です。", MsgBoxStyle.OkOnly, "Error")
-                Case &H15S
+                Case UPERR_NACK
                     MsgBox("正しいACK返答がありません。", MsgBoxStyle.OkOnly, "Error")
-                Case &H5S
+                Case UPERR_Parameter
                     MsgBox("パラメータが異常です。", MsgBoxStyle.OkOnly, "Error")
-                Case &H10S
+                Case UPERR_Protect
                     MsgBox("書込み禁止です。", MsgBoxStyle.OkOnly, "Error")
-                Case &H18S
+                Case UPERR_FLMD
                     MsgBox("書き込みエラー（FLMD）が発生しました。", MsgBoxStyle.OkOnly, "Error")
-                Case &H1AS
+                Case UPERR_MRG10
                     MsgBox("消去エラー（MRG10）が発生しました。", MsgBoxStyle.OkOnly, "Error")
-                Case &H1BS
+                Case UPERR_MRG11
                     MsgBox("内部書き込みエラー（MRG11）が発生しました。", MsgBoxStyle.OkOnly, "Error")
-                Case &HFS
+                Case UPERR_Verify
                     MsgBox("ベリファイで異常が見つかりました。", MsgBoxStyle.OkOnly, "Error")
-                Case &H23S
+                Case UPERR_DataFrame
                     MsgBox("データ・フレームに異常がありました。", MsgBoxStyle.OkOnly, "Error")
-                Case &H25S
+                Case UPERR_CommPort
                     MsgBox("通信ポート・エラーです。", MsgBoxStyle.OkOnly, "Error")
-                Case &H7ES
+                Case UPERR_Connect
                     MsgBox("システムの電源投入を確認できませんでした", MsgBoxStyle.OkOnly, "Error")
-                Case &H7FS
+                Case UPERR_Stop
                     MsgBox("書き込みを中止しました。", MsgBoxStyle.OkOnly, "Error")
                 Case Else
                     MsgBox("不明なエラーが発生しました。", MsgBoxStyle.OkOnly, "Error")
@@ -3086,40 +3087,40 @@ Err_subProcess05:
         Else
 
             Select Case gbytUpErrCode
-                Case 0
-                Case &H24S
+                Case UPERR_NONE
+                Case UPERR_File
                     MsgBox("BIN file can not be opened.", MsgBoxStyle.OkOnly, "Error")
-                Case &H1FS
+                Case UPERR_SendTimeOut
                     MsgBox("Sending ended: Send timeout.", MsgBoxStyle.OkOnly, "Error")
-                Case &H20S
+                Case UPERR_SendRetryOver
                     MsgBox("The number of Send Retry counts over 16 times.", MsgBoxStyle.OkOnly, "Error")
-                Case &H21S
+                Case UPERR_RecvTimeOut
                     MsgBox("Receiving ended: Receive timeout.", MsgBoxStyle.OkOnly, "Error")
-                Case &H22S
+                Case UPERR_RecvRetryOver
                     MsgBox("The number of Receive Retry counts over 16 times.", MsgBoxStyle.OkOnly, "Error")
-                Case &H7S
+                Case UPERR_CheckSum
                     MsgBox("Checksum value failure found.", MsgBoxStyle.OkOnly, "Error")
-                Case &H15S
+                Case UPERR_NACK
                     MsgBox("The correct ACK reply can not be found.", MsgBoxStyle.OkOnly, "Error")
-                Case &H5S
+                Case UPERR_Parameter
                     MsgBox("Parameter failure found.", MsgBoxStyle.OkOnly, "Error")
-                Case &H10S
+                Case UPERR_Protect
                     MsgBox("Writing is inhibited.", MsgBoxStyle.OkOnly, "Error")
-                Case &H18S
+                Case UPERR_FLMD
                     MsgBox("Writing error <FLMD> occurs.", MsgBoxStyle.OkOnly, "Error")
-                Case &H1AS
+                Case UPERR_MRG10
                     MsgBox("Erasing error <MRG10> occurs.", MsgBoxStyle.OkOnly, "Error")
-                Case &H1BS
+                Case UPERR_MRG11
                     MsgBox("Internal writing error <MRG11> occurs.", MsgBoxStyle.OkOnly, "Error")
-                Case &HFS
+                Case UPERR_Verify
                     MsgBox("The verifying failure has been found.", MsgBoxStyle.OkOnly, "Error")
-                Case &H23S
+                Case UPERR_DataFrame
                     MsgBox("Data frame failure has been found.", MsgBoxStyle.OkOnly, "Error")
-                Case &H25S
+                Case UPERR_CommPort
                     MsgBox("The communication port error occurs.", MsgBoxStyle.OkOnly, "Error")
-                Case &H7ES
+                Case UPERR_Connect
                     MsgBox("The system power-on can not be detected.", MsgBoxStyle.OkOnly, "Error")
-                Case &H7FS
+                Case UPERR_Stop
                     MsgBox("Writing has been stopped.", MsgBoxStyle.OkOnly, "Error")
                 Case Else
                     MsgBox("The unknown error occurs.", MsgBoxStyle.OkOnly, "Error")
@@ -3130,36 +3131,36 @@ Err_subProcess05:
 
     ''' <summary>
     ''' Runs on the DataReceived thread during step 5. It takes the reply into gbytRecvData, drops
-    ''' any further bytes and sets status 4 for the waiting loop.
+    ''' any further bytes and sets COMM_RECV for the waiting loop.
     ''' </summary>
     Private Sub subFirmUpdateComm()
 
         tmrComm.Enabled = False
         spComm.Read(gbytRecvData, 0, UBound(gbytRecvData))
         spComm.DiscardInBuffer()
-        gbytCommStatus = 4
+        gbytCommStatus = COMM_RECV
 
     End Sub
 
     ''' <summary>
-    ''' Reply timeout during step 5. Status 2 (waiting for a reply) becomes failure status 10, with
-    ''' gbytErrStatus 31 and error 33. Status 3 is set back to 1 so the frame is sent again, and all
-    ''' other statuses ignore the tick.
+    ''' Reply timeout during step 5. COMM_WAIT becomes COMM_ERR, with gbytErrStatus
+    ''' UPERR_SendTimeOut (31) and error 33. COMM_INT is set back to COMM_SEND so the frame is sent
+    ''' again, and all other statuses ignore the tick.
     ''' </summary>
     Private Sub subFirmUpdateInt()
 
         Select Case gbytCommStatus
-            Case 0
+            Case COMM_NONE
                 tmrComm.Enabled = False
-            Case 1, 4, 5
-            Case 2
+            Case COMM_SEND, COMM_RECV, COMM_END
+            Case COMM_WAIT
                 tmrComm.Enabled = False
-                gbytCommStatus = 10
-                gbytErrStatus = 31
+                gbytCommStatus = COMM_ERR
+                gbytErrStatus = UPERR_SendTimeOut
                 gbytProcessErr = 33
-            Case 3
+            Case COMM_INT
                 tmrComm.Enabled = False
-                gbytCommStatus = 1
+                gbytCommStatus = COMM_SEND
         Case Else
         End Select
 
