@@ -50,13 +50,13 @@ Public Class clsCommRecv
             Select Case gbytRecvData(9)
                 Case 0
                     gblnConnect = False
-                    gbytAdmin = 0
+                    gbytAdmin = gconUSER
                 Case 1
                     gblnConnect = True
-                    gbytAdmin = 0
+                    gbytAdmin = gconUSER
                 Case 2
                     gblnConnect = True
-                    gbytAdmin = 1
+                    gbytAdmin = gconADMIN
             End Select
         End If
     End Sub
